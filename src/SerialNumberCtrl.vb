@@ -43,15 +43,17 @@ Public Class SerialNumberCtrl
 #End Region
 
     ''' <summary>
-    ''' Assigning box text can raise TextChanged, which rebuilds Serial and calls back into this
-    ''' method, so it runs re-entrantly while the user types.
+    ''' Assigning box text can raise TextChanged, which rebuilds Serial from the boxes and calls
+    ''' back into this method, so it runs re-entrantly. The boxes are filled from a copy of the
+    ''' parts taken first, since that rebuild overwrites m_Serial with the boxes not yet assigned.
     ''' </summary>
     Private Sub UpdateSerial()
-        txtSerial1.Text = m_Serial(0)
-        txtSerial2.Text = m_Serial(1)
-        txtSerial3.Text = m_Serial(2)
-        txtSerial4.Text = m_Serial(3)
-        txtSerial5.Text = m_Serial(4)
+        Dim strParts() As String = m_Serial.Clone()
+        txtSerial1.Text = strParts(0)
+        txtSerial2.Text = strParts(1)
+        txtSerial3.Text = strParts(2)
+        txtSerial4.Text = strParts(3)
+        txtSerial5.Text = strParts(4)
 
         ' Parts belonging to hidden boxes are cleared here, so Serial and the completion check
         ' count only visible boxes.
