@@ -277,6 +277,7 @@ Public Class SerialNumberCtrl
 
     Public Sub ResetMaskEntry()
         m_MaskEntry = False
+        UpdateSerial()
     End Sub
 
     <System.ComponentModel.CategoryAttribute("Data"), _
