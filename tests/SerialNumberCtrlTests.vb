@@ -33,9 +33,9 @@ Public Class SerialNumberCtrlTests
 
     ''' <summary>Types as a user does: focus the box, then one character at a time at the caret.</summary>
     Private Sub TypeInto(ByVal index As Integer, ByVal text As String)
-        Box(index).Focus()
+        Dim target As TextBox = Box(index)
+        target.Focus()
         For Each ch As Char In text
-            Dim target As TextBox = Box(index)
             target.SelectionStart = target.TextLength
             target.SelectedText = ch
         Next
