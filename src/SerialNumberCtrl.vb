@@ -372,6 +372,7 @@ Public Class SerialNumberCtrl
         ' Setting Me.Height inside UpdateSerial can land here again; this stops once the
         ' height already matches.
         UpdateSerial()
+        MyBase.OnSizeChanged(e)
     End Sub
 
     Private Sub SerialNumberCtrl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -388,10 +389,10 @@ Public Class SerialNumberCtrl
     End Function
 
     Private Sub GenerateSerialFromInput()
-        ' Each box is padded to full width so that the Serial setter slices the same parts
-        ' back out. Hidden boxes are included too, but the setter's UpdateSerial clears them
-        ' before the completion check.
-        Me.Serial = (txtSerial1.Text.PadRight(m_MaxCharsPerBox) & txtSerial2.Text.PadRight(m_MaxCharsPerBox) & txtSerial3.Text.PadRight(m_MaxCharsPerBox) & txtSerial4.Text.PadRight(m_MaxCharsPerBox) & txtSerial5.Text.PadRight(m_MaxCharsPerBox))
+        ' Each box loses its hyphens first, as the Serial setter would, and is then padded to
+        ' full width so that the setter slices the same parts back out. Hidden boxes are
+        ' included too, but the setter's UpdateSerial clears them before the completion check.
+        Me.Serial = (txtSerial1.Text.Replace("-", "").PadRight(m_MaxCharsPerBox) & txtSerial2.Text.Replace("-", "").PadRight(m_MaxCharsPerBox) & txtSerial3.Text.Replace("-", "").PadRight(m_MaxCharsPerBox) & txtSerial4.Text.Replace("-", "").PadRight(m_MaxCharsPerBox) & txtSerial5.Text.Replace("-", "").PadRight(m_MaxCharsPerBox))
 
         ' Raised on every rebuild, including text assigned from code and the uppercase pass on
         ' leaving a box.
@@ -437,12 +438,12 @@ Public Class SerialNumberCtrl
             Return m_BackColor
         End Get
         Set(ByVal Value As System.Drawing.Color)
-            ' Me.BackColor below calls this same override; clearing the flag makes that nested
-            ' call do nothing, and the flag is restored before the boxes are repainted.
+            ' The boxes take Value while the control's own background becomes the control colour.
+            ' The flag is cleared meanwhile and restored before the boxes are repainted.
             If (m_bOverride) Then
                 m_bOverride = False
                 m_BackColor = Value
-                Me.BackColor = System.Drawing.SystemColors.Control
+                MyBase.BackColor = System.Drawing.SystemColors.Control
                 m_bOverride = True
                 UpdateSerial()
             End If

@@ -112,6 +112,10 @@ Public Class SerialNumberCtrlTests
         Assert.Empty(m_Completions)
         TypeInto(2, "j")
         Assert.Equal("ABCDEfghij", m_Completions.Single())
+        ' A hyphen typed in a box is dropped without shifting the later boxes.
+        Box(1).Select(4, 1)
+        Box(1).SelectedText = "-"
+        Assert.Equal({"ABCD", "fghij"}, {Box(1).Text, Box(2).Text})
     End Sub
 
     <Fact>
