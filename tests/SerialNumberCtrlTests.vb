@@ -1,6 +1,6 @@
 ''' <summary>
-''' One test per job of SerialNumberCtrl (shared/JOBS.md), with the control placed on a Form as a
-''' host places it, then tests of the rules those jobs rest on.
+''' Tests of what SerialNumberCtrl offers, with the control placed on a Form as a host places it,
+''' then tests of the rules it rests on.
 ''' </summary>
 Public Class SerialNumberCtrlTests
     Implements IDisposable
