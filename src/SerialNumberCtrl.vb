@@ -207,7 +207,7 @@ Public Class SerialNumberCtrl
     End Property
 
     Const DEFAULT_MAX_CHARS_PER_BOX As Integer = 5
-    Dim m_MaxCharsPerBox As Integer = 5
+    Dim m_MaxCharsPerBox As Integer = DEFAULT_MAX_CHARS_PER_BOX
     <System.ComponentModel.DescriptionAttribute("Maximum number of characters per serial box."), _
     System.ComponentModel.CategoryAttribute("Behavior")> Public Property MaxCharsPerBox() As Integer
         Get
