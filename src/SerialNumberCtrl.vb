@@ -385,7 +385,7 @@ Public Class SerialNumberCtrl
         Dim intLength As Integer = m_Serial(0).Length + m_Serial(1).Length + m_Serial(2).Length + m_Serial(3).Length + m_Serial(4).Length
         ' Complete means every visible box is full. For example, three boxes of 5 characters
         ' needs 15 characters in total.
-        Return IIf(intLength = m_MaxCharsPerBox * m_BoxesNum, True, False)
+        Return intLength = m_MaxCharsPerBox * m_BoxesNum
     End Function
 
     Private Sub GenerateSerialFromInput()
