@@ -174,10 +174,10 @@ Public Class SerialNumberCtrl
     System.ComponentModel.CategoryAttribute("Behavior")> _
     Public Property MoveToNextBoxWhenFull() As Boolean
         Get
-            Return m_bMoveToNextBoxWhenComplete
+            Return m_bMoveToNextBoxWhenFull
         End Get
         Set(ByVal Value As Boolean)
-            m_bMoveToNextBoxWhenComplete = Value
+            m_bMoveToNextBoxWhenFull = Value
         End Set
     End Property
 
@@ -576,7 +576,7 @@ Public Class SerialNumberCtrl
     Dim m_BoxesNum As Integer = 5
 
 #Region " Events "
-    Dim m_bMoveToNextBoxWhenComplete As Boolean = False
+    Dim m_bMoveToNextBoxWhenFull As Boolean = False
 
     <System.ComponentModel.CategoryAttribute("Changed"), System.ComponentModel.DescriptionAttribute("The entire serial number has been entered.")> Public Event SerialCompleted(ByVal CompleteSerial As String)
     <System.ComponentModel.CategoryAttribute("Changed"), System.ComponentModel.DescriptionAttribute("Part of the serial number has been changed.")> Public Event SerialChanged(ByVal CurrentSerial As String)
